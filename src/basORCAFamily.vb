@@ -284,8 +284,8 @@ Module basORCAFamily
     End Function
 
     ''' <summary>
-    ''' Loads every row whose Code1 equals strWCode and returns the count, or 0 on no rows or an
-    ''' exception.
+    ''' Loads every row whose Code2 equals the representative strWCode2, so the whole group is listed,
+    ''' the representative's own row included, and returns the count, or 0 on no rows or an exception.
     ''' </summary>
     Public Function Set_Family_Data(ByVal strWCode As String, ByVal strWCode2 As String) As Int32
 
@@ -306,7 +306,7 @@ Module basORCAFamily
             Next
             intFamilyCodeCount = 0
 
-            strSQL1 = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strWCode, "'", "''") & "'"
+            strSQL1 = "SELECT * FROM 家族 WHERE CODE2='" & Replace(strWCode2, "'", "''") & "'"
             strSQL2 = ""
 
             lngResult = Execute_Query(strSQL1 + strSQL2, 1)
@@ -341,8 +341,8 @@ Module basORCAFamily
     End Function
 
     ''' <summary>
-    ''' Unlike Set_Family_Data, this filters on Code2, so passing a representative's code lists the
-    ''' whole group, the representative's own row included.
+    ''' Same as Set_Family_Data, run against SQL Server Compact through Execute_Query_Compact2 and
+    ''' SqlCeResultSet.
     ''' </summary>
     Public Function Set_Family_Data_Compact(ByVal strWCode As String, ByVal strWCode2 As String) As Int32
 

@@ -25,7 +25,7 @@ Public Class frmORCAByomeiDrug
         strSQL = "select tbl_ptnum.ptnum,  tbl_ptbyomei.* from tbl_ptbyomei INNER JOIN tbl_ptnum ON tbl_ptbyomei.ptid=tbl_ptnum.ptid WHERE ptnum='" & Replace(strNowData, "'", "''") & "'"
         ret = Set_Data(strSQL)
 
-        drugDay = ORCA_GetZenkaiSyohoDay3(strNowData, "", Date.Today.ToString("yyyy/MM/DDB"))
+        drugDay = ORCA_GetZenkaiSyohoDay3(strNowData, "", Date.Today.ToString("yyyy/MM/dd"))
         ' The time part "0:00:00" is removed so the label shows only the date. Set_Data2 later
         ' parses this label text.
         drugDay = drugDay.Replace("0:00:00", "").Trim
