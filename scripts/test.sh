@@ -15,6 +15,7 @@ export TDS_PORT=14330 PGPORT
 mono "$TBIN/Stubs.exe" "$TDS_PORT" >/dev/null &
 tds=$!
 trap 'kill $tds 2>/dev/null' EXIT
+for _ in $(seq 50); do (exec 3<>"/dev/tcp/127.0.0.1/$TDS_PORT") 2>/dev/null && break; sleep 0.2; done
 rc=0
 mono "$TBIN/nunit3-console.exe" "$TBIN/ORCAFamily.Tests.exe" --inprocess --noheader --labels=Before \
   --result="$TBIN/TestResult.xml" || rc=$?

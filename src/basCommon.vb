@@ -55,49 +55,54 @@ Module basCommon
         Return Get_AppPath() & "\" & Get_AppExeName2() & ".ini"
     End Function
 
-    ''' <summary>The value of key in [section] of the settings file, or "" when it is missing.</summary>
-    Public Function Get_IniString(ByVal strSection As String, ByVal strKey As String) As String
-        Dim strNowSection As String = ""
-
-        If Not File.Exists(Get_IniFileName()) Then Return ""
-        For Each strLine As String In File.ReadAllLines(Get_IniFileName(), encShiftJIS)
-            strLine = strLine.Trim
-            If strLine.StartsWith("[") AndAlso strLine.EndsWith("]") Then
-                strNowSection = strLine.Substring(1, strLine.Length - 2)
-            ElseIf String.Equals(strNowSection, strSection, StringComparison.OrdinalIgnoreCase) AndAlso strLine.IndexOf("=") > 0 Then
-                If String.Equals(strLine.Substring(0, strLine.IndexOf("=")).Trim, strKey, StringComparison.OrdinalIgnoreCase) Then
-                    Return strLine.Substring(strLine.IndexOf("=") + 1).Trim
-                End If
-            End If
-        Next
-        Return ""
-    End Function
-
-    ''' <summary>Writes key=value into [section] of the settings file, adding either when missing.</summary>
-    Public Sub Put_IniString(ByVal strSection As String, ByVal strKey As String, ByVal strValue As String)
+    ''' <summary>
+    ''' The settings file's lines, with the index of the key's line in [section] (-1 when missing) and
+    ''' the index after the section's last line (-1 when the section is missing).
+    ''' </summary>
+    Private Function Find_IniKey(ByVal strSection As String, ByVal strKey As String, ByRef intKeyLine As Integer, ByRef intSectionEnd As Integer) As List(Of String)
         Dim lines As New List(Of String)
-        Dim strNowSection As String = ""
-        Dim intSectionEnd As Integer = -1
+        Dim blnInSection As Boolean = False
 
+        intKeyLine = -1
+        intSectionEnd = -1
         If File.Exists(Get_IniFileName()) Then lines.AddRange(File.ReadAllLines(Get_IniFileName(), encShiftJIS))
         For intI As Integer = 0 To lines.Count - 1
             Dim strLine As String = lines(intI).Trim
             If strLine.StartsWith("[") AndAlso strLine.EndsWith("]") Then
-                strNowSection = strLine.Substring(1, strLine.Length - 2)
-            ElseIf String.Equals(strNowSection, strSection, StringComparison.OrdinalIgnoreCase) Then
-                If strLine.IndexOf("=") > 0 AndAlso String.Equals(strLine.Substring(0, strLine.IndexOf("=")).Trim, strKey, StringComparison.OrdinalIgnoreCase) Then
-                    lines(intI) = strKey & "=" & strValue
-                    File.WriteAllLines(Get_IniFileName(), lines, encShiftJIS)
-                    Exit Sub
+                blnInSection = String.Equals(strLine.Substring(1, strLine.Length - 2), strSection, StringComparison.OrdinalIgnoreCase)
+                If blnInSection Then intSectionEnd = intI + 1
+            ElseIf blnInSection AndAlso strLine.Length > 0 Then
+                intSectionEnd = intI + 1
+                If intKeyLine < 0 AndAlso strLine.IndexOf("=") > 0 AndAlso String.Equals(strLine.Substring(0, strLine.IndexOf("=")).Trim, strKey, StringComparison.OrdinalIgnoreCase) Then
+                    intKeyLine = intI
                 End If
             End If
-            If String.Equals(strNowSection, strSection, StringComparison.OrdinalIgnoreCase) AndAlso strLine.Length > 0 Then intSectionEnd = intI
         Next
-        If intSectionEnd < 0 Then
+        Return lines
+    End Function
+
+    ''' <summary>The value of key in [section] of the settings file, or "" when it is missing.</summary>
+    Public Function Get_IniString(ByVal strSection As String, ByVal strKey As String) As String
+        Dim intKeyLine, intSectionEnd As Integer
+        Dim lines As List(Of String) = Find_IniKey(strSection, strKey, intKeyLine, intSectionEnd)
+
+        If intKeyLine < 0 Then Return ""
+        Return lines(intKeyLine).Substring(lines(intKeyLine).IndexOf("=") + 1).Trim
+    End Function
+
+    ''' <summary>Writes key=value into [section] of the settings file, adding either when missing.</summary>
+    Public Sub Put_IniString(ByVal strSection As String, ByVal strKey As String, ByVal strValue As String)
+        Dim intKeyLine, intSectionEnd As Integer
+        Dim lines As List(Of String) = Find_IniKey(strSection, strKey, intKeyLine, intSectionEnd)
+
+        If intKeyLine >= 0 Then
+            lines(intKeyLine) = strKey & "=" & strValue
+        ElseIf intSectionEnd >= 0 Then
+            lines.Insert(intSectionEnd, strKey & "=" & strValue)
+        Else
             lines.Add("[" & strSection & "]")
-            intSectionEnd = lines.Count - 1
+            lines.Add(strKey & "=" & strValue)
         End If
-        lines.Insert(intSectionEnd + 1, strKey & "=" & strValue)
         File.WriteAllLines(Get_IniFileName(), lines, encShiftJIS)
     End Sub
 
