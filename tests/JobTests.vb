@@ -92,18 +92,25 @@ Public Class JobTests
     End Sub
 
     <Test>
-    Public Sub Job06_NameSearchFillsThePatientNumber()
+    Public Sub Job06_NameSearchFillsThePatientOrRepresentativeNumber()
         Window.txtSCode.Text = ""
-        Dialogs.Run(Sub() Window.cmdSearchName.PerformClick(),
-            Sub(f)
-                Ctl(f, "txtName").Text = "ハナコ"
-                Click(f, "cmdSearch")
-                Dim grid = CType(Ctl(f, "dgvData"), DataGridView)
-                grid.CurrentCell = grid.Rows(0).Cells(0)
-                Click(f, "cmdSelect")
-            End Sub)
+        Window.txtSCode2.Text = ""
+        Dialogs.Run(Sub() Window.cmdSearchName.PerformClick(), ChooseFirst("ハナコ"))
+        Dialogs.Run(Sub() Window.cmdSearchName2.PerformClick(), ChooseFirst("太郎"))
         Assert.That(Window.txtSCode.Text, Iz.EqualTo("00002"))
+        Assert.That(Window.txtSCode2.Text, Iz.EqualTo("00001"))
     End Sub
+
+    ''' <summary>Searches frmPatientSearchORCA for the text and chooses the first patient found.</summary>
+    Private Shared Function ChooseFirst(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   Ctl(f, "txtName").Text = text
+                   Click(f, "cmdSearch")
+                   Dim grid = CType(Ctl(f, "dgvData"), DataGridView)
+                   grid.CurrentCell = grid.Rows(0).Cells(0)
+                   Click(f, "cmdSelect")
+               End Sub
+    End Function
 
     <Test>
     Public Sub Job07_RemovesAMember()
