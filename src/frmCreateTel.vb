@@ -13,12 +13,14 @@ Public Class frmCreateTel
             Exit Sub
         End If
 
+        cmdStart.Enabled = False
         If intDBType = 1 Then
         Else
             'compact
             lngResult = Create_Data_Compact()
 
         End If
+        cmdStart.Enabled = True
        
         If lngResult = 0 Then
             MessageBox.Show("データを作成しました。", "作成完了", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -37,8 +39,8 @@ Public Class frmCreateTel
 
 
     ''' <summary>
-    ''' Rebuilds 家族 from scratch and returns 0, or -1 when either DELETE reports -1. Heads become
-    ''' representatives first, and members are then linked to them by phone in a final join.
+    ''' Rebuilds 家族 from scratch and returns 0, or -1 when a DELETE or an INSERT reports -1. Heads
+    ''' become representatives first, and members are then linked to them by phone in a final join.
     ''' </summary>
     Private Function Create_Data_Compact() As Integer
 
@@ -85,6 +87,10 @@ Public Class frmCreateTel
                 ' A representative row has Code1 and Code2 both set to the head's ptnum.
                 strSQLb = " Values ('" & strWCode & "','" & strWCode & "'," & strWTel & ")"
                 lngResult = Execute_Query_Compact(strSQLh + strSQLb, 0)
+                If lngResult = -1 Then
+                    Create_Data_Compact = -1
+                    Exit Function
+                End If
                 System.Windows.Forms.Application.DoEvents()
             Loop
         Else
@@ -114,6 +120,10 @@ Public Class frmCreateTel
                     End If
                     strSQLb = " Values ('" & strWCode & "'," & strWTel & ")"
                     lngResult = Execute_Query_Compact(strSQLh + strSQLb, 0)
+                    If lngResult = -1 Then
+                        Create_Data_Compact = -1
+                        Exit Function
+                    End If
                 End If
                 System.Windows.Forms.Application.DoEvents()
             Loop
@@ -127,7 +137,7 @@ Public Class frmCreateTel
         strSQLb = " SELECT 作業用世帯主電話.Code, 家族.Code2,作業用世帯主電話.自宅電話 FROM 家族 INNER JOIN 作業用世帯主電話 ON 家族.Tel = 作業用世帯主電話.自宅電話"
         lngResult = Execute_Query_Compact(strSQLh + strSQLb, 0)
 
-        Create_Data_Compact = 0
+        Create_Data_Compact = lngResult
 
     End Function
 

@@ -222,6 +222,8 @@ Public Class frmORCAByomeiDrug
         End If
         '20230220 ADD ED
 
+        ' No zainum on that day leaves no drugs to list, and an empty IN list is not valid SQL.
+        If strWork.Length = 0 Then Return 0
         strSQL = "SELECT DISTINCT tbl_sryact.sryka,tbl_sryact.ptid, tbl_sryact.sryym, tbl_sryact.srykbn,tbl_sryact.zainum, tbl_sryact.srycd1 AS DCode , tbl_tensu.name AS Dname, tbl_sryact.srysuryo1 AS DSURYO, tbl_tensu.taniname AS Dtani, tbl_sryact.srykaisu1 AS DKAISU FROM tbl_sryact INNER JOIN tbl_tensu ON tbl_sryact.srycd1 = tbl_tensu.srycd where ptid=" & strNowID & " AND  sryym ='" & strprtDay.Substring(0, 6) & "' AND zainum IN (" & strWork & ")"
         strSQL3 = "SELECT DISTINCT tbl_sryact.sryka,tbl_sryact.ptid, tbl_sryact.sryym, tbl_sryact.srykbn,tbl_sryact.zainum, tbl_sryact.srycd2 AS DCode , tbl_tensu.name AS Dname, tbl_sryact.srysuryo2 AS DSURYO, tbl_tensu.taniname AS Dtani, tbl_sryact.srykaisu2 AS DKAISU FROM tbl_sryact INNER JOIN tbl_tensu ON tbl_sryact.srycd2 = tbl_tensu.srycd where ptid=" & strNowID & " AND sryym ='" & strprtDay.Substring(0, 6) & "' AND zainum IN (" & strWork & ")"
         strSQL4 = "SELECT DISTINCT tbl_sryact.sryka,tbl_sryact.ptid, tbl_sryact.sryym, tbl_sryact.srykbn,tbl_sryact.zainum, tbl_sryact.srycd3 AS DCode , tbl_tensu.name AS Dname, tbl_sryact.srysuryo3 AS DSURYO, tbl_tensu.taniname AS Dtani, tbl_sryact.srykaisu3 AS DKAISU FROM tbl_sryact INNER JOIN tbl_tensu ON tbl_sryact.srycd3 = tbl_tensu.srycd where ptid=" & strNowID & " AND sryym ='" & strprtDay.Substring(0, 6) & "' AND zainum IN (" & strWork & ")"
@@ -316,7 +318,7 @@ Public Class frmORCAByomeiDrug
                     If tmpCode.Length <> 0 AndAlso (tmpCode.Substring(0, 1) = "6" Or tmpCode.Substring(0, 1) = "7") Then
                         Dsuryo = Decimal.Parse(NpgsqlDataRdr("DSuryo").ToString)
 
-                        If Dsuryo.ToString.IndexOf(".") >= 0 Then
+                        If Dsuryo = Decimal.Truncate(Dsuryo) Then
                             .Rows(xx - 1).Cells(4).Value = Dsuryo.ToString("#,##0")
                         Else
                             .Rows(xx - 1).Cells(4).Value = Dsuryo.ToString("#,##0.00")

@@ -20,9 +20,10 @@ Public Class Program
     Public Shared FirstStart As List(Of String)
     Public Shared FreeDayText As String
 
-    ' The test's own ORCA rows: a second unpaid bill (00003), and prescriptions of 00002 on
-    ' 2026/10/31 and, of another kind (srykbn 11), on 2026/11/05.
+    ' The test's own ORCA rows: a second unpaid bill (00003), prescriptions of 00002 on
+    ' 2026/10/31 and, of another kind (srykbn 11), on 2026/11/05, and a fractional quantity.
     Private Const OwnRows As String = "INSERT INTO tbl_syunou_main VALUES (3, '01', '20261105', 500, 0, '1');" &
+        "UPDATE tbl_sryact SET srysuryo1 = 1.5 WHERE srycd1 = '620000002';" &
         "INSERT INTO tbl_sryacct_main (ptid, sryka, sryym, srykbn, zainum, zaikaisu, day_31) VALUES (2, '01', '202610', '21', 3, 14, 1);" &
         "INSERT INTO tbl_sryacct_main (ptid, sryka, sryym, srykbn, zainum, zaikaisu, day_5) VALUES (2, '01', '202611', '11', 4, 1, 1);"
 

@@ -192,7 +192,7 @@ Public Class JobTests
             End Sub)
         Assert.That(drugDay, Iz.EqualTo("2026/11/10"))
         Assert.That(diagnoses, Iz.EqualTo({"主|高血圧症|R07.04.10||", "|急性上気道炎|R08.11.10|R08.11.24|治癒"}))
-        Assert.That(drugs, Iz.EquivalentTo({"内|1|620000001|アムロジピン錠５ｍｇ|1.00|錠", "内|2|620000002|カルボシステイン錠５００ｍｇ|3.00|錠", "内|2|120001210|処方料|7|"}))
+        Assert.That(drugs, Iz.EquivalentTo({"内|1|620000001|アムロジピン錠５ｍｇ|1|錠", "内|2|620000002|カルボシステイン錠５００ｍｇ|1.50|錠", "内|2|120001210|処方料|7|"}))
     End Sub
 
     <Test>
@@ -202,6 +202,16 @@ Public Class JobTests
             Sub(f) Click(f, "cmdStart"), Reply(DialogResult.Yes), Reply(DialogResult.OK)),
             Has.Member("作成完了: データを作成しました。"))
         Assert.That(FamilyRows(), Iz.EqualTo({"00001>00001", "00002>00001", "00003>00001", "00004>00004"}))
+
+        ' A member's insert into the work table that fails is reported, and the screen stays open.
+        Execute_Query_Compact("CREATE TRIGGER refuse BEFORE INSERT ON 作業用世帯主電話 BEGIN SELECT RAISE(ABORT, 'refused'); END", 0)
+        Try
+            Assert.That(Dialogs.Run(Sub() Window.mnuCreateTel.PerformClick(),
+                Sub(f) Click(f, "cmdStart"), Reply(DialogResult.Yes), Reply(DialogResult.OK), Sub(f) Click(f, "cmdCancel")),
+                Has.Member("作成エラー: データを作成に失敗しました。"))
+        Finally
+            Execute_Query_Compact("DROP TRIGGER refuse", 0)
+        End Try
     End Sub
 
     <Test>
