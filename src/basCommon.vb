@@ -3,7 +3,7 @@ Imports System.Text
 
 ''' <summary>
 ''' Settings, program paths and small utilities shared by every screen. The settings are kept in
-''' the ini file that Get_Sys names: the program folder + Get_AppExeName2() + ".ini".
+''' the ini file beside the program, named after it (ORCAFamily.ini).
 ''' </summary>
 Module basCommon
 
@@ -39,20 +39,12 @@ Module basCommon
         Return Application.StartupPath.TrimEnd("\"c, "/"c)
     End Function
 
-    Public Function Get_AppPath2() As String
-        Return Get_AppPath()
-    End Function
-
-    Public Function Get_AppExeName2() As String
-        Return Path.GetFileNameWithoutExtension(GetType(basCommon).Assembly.Location)
-    End Function
-
     Public Function Get_CommandLine() As String
         Return Command().Trim
     End Function
 
     Private Function Get_IniFileName() As String
-        Return Get_AppPath() & "\" & Get_AppExeName2() & ".ini"
+        Return Get_AppPath() & "\" & Path.GetFileNameWithoutExtension(GetType(basCommon).Assembly.Location) & ".ini"
     End Function
 
     ''' <summary>

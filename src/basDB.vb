@@ -84,9 +84,4 @@ Module basDB
         End Try
     End Function
 
-    ''' <summary>The Compact query whose rows the callers read from SqlCeResultSet.</summary>
-    Public Function Execute_Query_Compact2(ByVal strSQL As String, ByVal intMode As Integer) As Integer
-        Return Execute_Query_Compact(strSQL, intMode)
-    End Function
-
 End Module

@@ -1,5 +1,3 @@
-Imports System.Text
-
 ''' <summary>
 ''' Shared lookup state. The Set_* functions fill strFamily and strFamily2 from index 1 and set
 ''' intFamilyCodeCount, so index 0 is always left empty.
@@ -23,20 +21,16 @@ Module basORCAFamily
 
         Dim lngResult As Int32
         Dim strwData As String = ""
-        Dim lngCount As Integer
 
-        Dim strSQL1 As String
-        Dim strSQL2 As String
+        Dim strSQL As String
 
         Try
 
-            strSQL1 = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "'"
-            strSQL2 = ""
+            strSQL = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "'"
 
-            lngResult = Execute_Query(strSQL1 + strSQL2, 1)
+            lngResult = Execute_Query(strSQL, 1)
 
             intFamilyCodeCount = 0
-            lngCount = 0
 
             If (sqlDataRdr IsNot Nothing) AndAlso sqlDataRdr.HasRows Then
                 Do While sqlDataRdr.Read()
@@ -67,20 +61,16 @@ Module basORCAFamily
 
         Dim lngResult As Int32
         Dim strwData As String = ""
-        Dim lngCount As Integer
 
-        Dim strSQL1 As String
-        Dim strSQL2 As String
+        Dim strSQL As String
 
         Try
 
-            strSQL1 = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "' AND CODE2='" & Replace(strwCode, "'", "''") & "'"
-            strSQL2 = ""
+            strSQL = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "' AND CODE2='" & Replace(strwCode, "'", "''") & "'"
 
-            lngResult = Execute_Query(strSQL1 + strSQL2, 1)
+            lngResult = Execute_Query(strSQL, 1)
 
             intFamilyCodeCount = 0
-            lngCount = 0
 
             If (sqlDataRdr IsNot Nothing) AndAlso sqlDataRdr.HasRows Then
                 Do While sqlDataRdr.Read()
@@ -105,26 +95,22 @@ Module basORCAFamily
 
     ''' <summary>
     ''' Same lookup as Get_Family_Data, run against SQL Server Compact through
-    ''' Execute_Query_Compact2 and SqlCeResultSet.
+    ''' Execute_Query_Compact and SqlCeResultSet.
     ''' </summary>
     Public Function Get_Family_Data_Compact(ByVal strwCode As String) As String
 
         Dim lngResult As Int32
         Dim strwData As String = ""
-        Dim lngCount As Integer
 
-        Dim strSQL1 As String
-        Dim strSQL2 As String
+        Dim strSQL As String
 
         Try
 
-            strSQL1 = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "'"
-            strSQL2 = ""
+            strSQL = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "'"
 
-            lngResult = Execute_Query_Compact2(strSQL1 + strSQL2, 1)
+            lngResult = Execute_Query_Compact(strSQL, 1)
 
             intFamilyCodeCount = 0
-            lngCount = 0
 
             If (SqlCeResultSet IsNot Nothing) AndAlso SqlCeResultSet.HasRows Then
                 Do While SqlCeResultSet.Read()
@@ -154,20 +140,16 @@ Module basORCAFamily
 
         Dim lngResult As Int32
         Dim strwData As String = ""
-        Dim lngCount As Integer
 
-        Dim strSQL1 As String
-        Dim strSQL2 As String
+        Dim strSQL As String
 
         Try
 
-            strSQL1 = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "' AND CODE2='" & Replace(strwCode, "'", "''") & "'"
-            strSQL2 = ""
+            strSQL = "SELECT * FROM 家族 WHERE CODE1='" & Replace(strwCode, "'", "''") & "' AND CODE2='" & Replace(strwCode, "'", "''") & "'"
 
-            lngResult = Execute_Query_Compact2(strSQL1 + strSQL2, 1)
+            lngResult = Execute_Query_Compact(strSQL, 1)
 
             intFamilyCodeCount = 0
-            lngCount = 0
 
             If (SqlCeResultSet IsNot Nothing) AndAlso SqlCeResultSet.HasRows Then
                 Do While SqlCeResultSet.Read()
@@ -191,20 +173,6 @@ Module basORCAFamily
     End Function
 
     Public Function Get_Sys() As Integer
-
-
-        Dim strRet As New StringBuilder
-        strRet.Capacity = 256
-        Dim strIniFile As String
-
-        ' Adds a trailing backslash only when it is missing, so the file name is appended without
-        ' a doubled separator.
-        strIniFile = Application.StartupPath
-        If Not (strIniFile.EndsWith("\")) Then
-            strIniFile = strIniFile & "\"
-        End If
-        strIniFile = strIniFile & Get_AppExeName2() & ".ini"
-
         Return 0
     End Function
 
@@ -215,8 +183,6 @@ Module basORCAFamily
     Public Function Put_Family_Data(ByVal strWCode1 As String, ByVal strWCode2 As String) As Int32
 
         Dim lngResult As Int32
-        Dim lngRecordNo As Int32 = 0
-        Dim lngCount As Int32
 
         Dim strSQL1 As String
         Dim strSQL2 As String
@@ -227,8 +193,6 @@ Module basORCAFamily
             strSQL2 = " Values ('" & Replace(strWCode1, "'", "''") & "','" & Replace(strWCode2, "'", "''") & "')"
 
             lngResult = Execute_Query(strSQL1 + strSQL2, 0)
-            If lngResult <> 0 Then
-            End If
 
             Put_Family_Data = 0
 
@@ -245,8 +209,6 @@ Module basORCAFamily
     Public Function Put_Family_Data_Compact(ByVal strWCode1 As String, ByVal strWCode2 As String) As Int32
 
         Dim lngResult As Int32
-        Dim lngRecordNo As Int32 = 0
-        Dim lngCount As Int32
 
         Dim strSQL1 As String
         Dim strSQL2 As String
@@ -257,8 +219,6 @@ Module basORCAFamily
             strSQL2 = " Values ('" & Replace(strWCode1, "'", "''") & "','" & Replace(strWCode2, "'", "''") & "')"
 
             lngResult = Execute_Query_Compact(strSQL1 + strSQL2, 0)
-            If lngResult <> 0 Then
-            End If
 
             Put_Family_Data_Compact = 0
 
@@ -271,15 +231,6 @@ Module basORCAFamily
 
 
     Public Function Put_Sys() As Integer
-
-        Dim strIniFile As String
-
-        strIniFile = Application.StartupPath
-        If Not (strIniFile.EndsWith("\")) Then
-            strIniFile = strIniFile & "\"
-        End If
-        strIniFile = strIniFile & Get_AppExeName2() & ".ini"
-
         Return 0
     End Function
 
@@ -293,8 +244,7 @@ Module basORCAFamily
         Dim lngRecordNo As Int32 = 0
         Dim lngCount As Int32
 
-        Dim strSQL1 As String
-        Dim strSQL2 As String
+        Dim strSQL As String
 
         Try
 
@@ -306,10 +256,9 @@ Module basORCAFamily
             Next
             intFamilyCodeCount = 0
 
-            strSQL1 = "SELECT * FROM 家族 WHERE CODE2='" & Replace(strWCode2, "'", "''") & "'"
-            strSQL2 = ""
+            strSQL = "SELECT * FROM 家族 WHERE CODE2='" & Replace(strWCode2, "'", "''") & "'"
 
-            lngResult = Execute_Query(strSQL1 + strSQL2, 1)
+            lngResult = Execute_Query(strSQL, 1)
 
             lngCount = 0
             If (sqlDataRdr IsNot Nothing) AndAlso sqlDataRdr.HasRows Then
@@ -341,7 +290,7 @@ Module basORCAFamily
     End Function
 
     ''' <summary>
-    ''' Same as Set_Family_Data, run against SQL Server Compact through Execute_Query_Compact2 and
+    ''' Same as Set_Family_Data, run against SQL Server Compact through Execute_Query_Compact and
     ''' SqlCeResultSet.
     ''' </summary>
     Public Function Set_Family_Data_Compact(ByVal strWCode As String, ByVal strWCode2 As String) As Int32
@@ -350,8 +299,7 @@ Module basORCAFamily
         Dim lngRecordNo As Int32 = 0
         Dim lngCount As Int32
 
-        Dim strSQL1 As String
-        Dim strSQL2 As String
+        Dim strSQL As String
 
         Try
 
@@ -361,10 +309,9 @@ Module basORCAFamily
             Next
             intFamilyCodeCount = 0
 
-            strSQL1 = "SELECT * FROM 家族 WHERE CODE2='" & Replace(strWCode2, "'", "''") & "'"
-            strSQL2 = ""
+            strSQL = "SELECT * FROM 家族 WHERE CODE2='" & Replace(strWCode2, "'", "''") & "'"
 
-            lngResult = Execute_Query_Compact2(strSQL1 + strSQL2, 1)
+            lngResult = Execute_Query_Compact(strSQL, 1)
 
             lngCount = 0
             If (SqlCeResultSet IsNot Nothing) AndAlso SqlCeResultSet.HasRows Then

@@ -467,7 +467,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuHelpManual_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelpManual.Click
-        System.Diagnostics.Process.Start(Get_AppPath2() + "\manual.pdf")
+        System.Diagnostics.Process.Start(Get_AppPath() + "\manual.pdf")
     End Sub
 
     Private Sub mnuToolDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolDB.Click

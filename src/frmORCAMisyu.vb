@@ -13,7 +13,7 @@ Public Class frmORCAMisyu
         If dgvData.Rows.Count = 0 Then
             Exit Sub
         End If
-        strFileName = Save_FileName("未収詳細" & Date.Today.ToString("yyyyMMdd") & ".csv", Get_AppPath2, strSelect, "保存するファイル名")
+        strFileName = Save_FileName("未収詳細" & Date.Today.ToString("yyyyMMdd") & ".csv", Get_AppPath, strSelect, "保存するファイル名")
         ' An empty name writes nothing.
         If strFileName.Length > 0 Then
             intRetCode = DGV2CSV(dgvData, strFileName)

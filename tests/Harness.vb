@@ -111,7 +111,7 @@ Public Class Program
                 rows.Add(sqlDataRdr("Code1") & ">" & sqlDataRdr("Code2"))
             Loop
         Else
-            Execute_Query_Compact2("SELECT Code1, Code2 FROM 家族 ORDER BY Code1", 1)
+            Execute_Query_Compact("SELECT Code1, Code2 FROM 家族 ORDER BY Code1", 1)
             Do While SqlCeResultSet.Read()
                 rows.Add(SqlCeResultSet("Code1") & ">" & SqlCeResultSet("Code2"))
             Loop
