@@ -18,12 +18,12 @@ Public Class frmMain
         End If
 
         With dgvData
-            Dim xx1 As Integer
-            xx1 = .CurrentCellAddress.Y
+            Dim xxRow As Integer
+            xxRow = .CurrentCellAddress.Y
 
-            FCode = .Rows(xx1).Cells(0).Value
-            Name = .Rows(xx1).Cells(1).Value
-            id = .Rows(xx1).Cells(9).Value
+            FCode = .Rows(xxRow).Cells(0).Value
+            Name = .Rows(xxRow).Cells(1).Value
+            id = .Rows(xxRow).Cells(9).Value
         End With
 
         ' The detail dialog gets its input through these shared values, so they must be set before
@@ -110,31 +110,31 @@ Public Class frmMain
     End Sub
 
     Private Sub cmdMisyu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdMisyu.Click
-        Dim ID As String = ""
-        Dim intID As Integer = 0
+        Dim FCode As String = ""
+        Dim intMisyu As Integer = 0
 
         If dgvData.Rows.Count = 0 Then
             Exit Sub
         End If
 
-        Dim xx1 As Integer
+        Dim xxRow As Integer
         With dgvData
-            xx1 = .CurrentCellAddress.Y
+            xxRow = .CurrentCellAddress.Y
 
             ' Cell 6 holds the balance text written by Set_Data_Detail, so a member without a
             ' balance reads 0 and stops here.
-            intID = .Rows(xx1).Cells(6).Value
-            ID = .Rows(xx1).Cells(0).Value
+            intMisyu = .Rows(xxRow).Cells(6).Value
+            FCode = .Rows(xxRow).Cells(0).Value
         End With
 
-        If intID = 0 Then
+        If intMisyu = 0 Then
             MessageBox.Show("未収金はありません。", "未収詳細", _
                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             Exit Sub
         End If
 
-        strNowData = ID
+        strNowData = FCode
         intNowData = 0
 
         Dim FORM As New frmORCAMisyu
@@ -300,8 +300,6 @@ Public Class frmMain
     End Sub
 
     Private Sub cmdSearchName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearchName.Click
-        Dim xxResult As Integer = 0
-
         ' Cleared first so that a cancelled search leaves the text box unchanged.
         strNowORCAkanjyaCode = ""
 
@@ -316,8 +314,6 @@ Public Class frmMain
     End Sub
 
     Private Sub cmdSearchName2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearchName2.Click
-        Dim xxResult As Integer = 0
-
         strNowORCAkanjyaCode = ""
 
         Dim FORM As New frmPatientSearchORCA
@@ -530,12 +526,9 @@ Public Class frmMain
         Dim intRow As Integer = 0
         Dim intResult As Integer
         Dim wwRow As Integer = 0
-        Dim wwCount As Integer = 0
-        Dim intRows As Integer = 0
         Dim strSex As String
         Dim strWarekiDate As String
 
-        Dim ErrMessage As String = ""
         Try
             Cursor.Current = Cursors.WaitCursor
             With dgvData
@@ -557,7 +550,6 @@ Public Class frmMain
                 ' The grid is empty at this point, so the row index starts at -1 and matches the
                 ' new row. The first Rows.Add gives index 0.
                 wwRow = -1
-                wwCount = 0
 
                 With dgvData
                     .Visible = False
@@ -584,7 +576,6 @@ Public Class frmMain
                         ' The ptid is kept in column 9 for the diagnosis/medication dialog.
                         .Rows(wwRow).Cells(9).Value = NpgsqlDataRdr("ptid").ToString.Trim
 
-                        wwCount = wwCount + 1
                         Application.DoEvents()
                     End While
                     .Visible = True
@@ -614,12 +605,8 @@ Public Class frmMain
     Private Function Set_Data_Daihyou(ByVal strWCode As String) As Integer
 
         Dim intResult As Integer
-        Dim wwRow As Integer = 0
-        Dim wwCount As Integer = 0
-        Dim intRows As Integer = 0
         Dim strSex As String
         Dim wwSQL As String
-        Dim ErrMessage As String = ""
         Try
             Cursor.Current = Cursors.WaitCursor
 
@@ -668,33 +655,32 @@ Public Class frmMain
     ''' 3000 are shown as 1,200 and 3,000, and the total is 4,200 in red.
     ''' </summary>
     Private Function Set_Data_Detail() As Integer
-        Dim intCol As Integer
         Dim intCount As Integer
         Dim intRow As Integer = 0
-        Dim intKaten As Integer = 0
+        Dim intMisyuTotal As Integer = 0
         Dim intMisyu As Integer = 0
         intCount = dgvData.RowCount
 
-        For intCol = 0 To intCount - 1
+        For intRow = 0 To intCount - 1
             With dgvData
-                Dim ORCAPTID As String = .Rows(intCol).Cells(0).Value
-                Dim LastKaten As String
-                LastKaten = ORCA_GetLastDay_Ptnum2(ORCAPTID, "")
+                Dim ORCAPTID As String = .Rows(intRow).Cells(0).Value
+                Dim LastDay As String
+                LastDay = ORCA_GetLastDay_Ptnum2(ORCAPTID, "")
                 ' An empty last-visit result leaves the cell blank.
-                If LastKaten.Length > 0 Then
-                    .Rows(intCol).Cells(5).Value = LastKaten
+                If LastDay.Length > 0 Then
+                    .Rows(intRow).Cells(5).Value = LastDay
                 End If
 
                 intMisyu = ORCA_Get_Misyukin(ORCAPTID)
-                .Rows(intCol).Cells(6).Value = intMisyu.ToString("#,##0")
-                intKaten = intKaten + intMisyu
+                .Rows(intRow).Cells(6).Value = intMisyu.ToString("#,##0")
+                intMisyuTotal = intMisyuTotal + intMisyu
 
             End With
-        Next intCol
+        Next intRow
 
-        lbMisyu.Text = intKaten.ToString("#,##0")
+        lbMisyu.Text = intMisyuTotal.ToString("#,##0")
         ' A total of 0 is shown in black, any other total in red.
-        If intKaten <> 0 Then lbMisyu.ForeColor = Color.Red Else lbMisyu.ForeColor = Color.Black
+        If intMisyuTotal <> 0 Then lbMisyu.ForeColor = Color.Red Else lbMisyu.ForeColor = Color.Black
 
         Return 0
     End Function
