@@ -73,13 +73,8 @@ Public Class frmORCAMisyu
         Set_Data = 0
         Dim intRetCode As Integer
         Dim intI As Integer
-        Dim intX As Integer
-        Dim intKaisu As Integer
+        Dim intRow As Integer
         Dim strSeiBetu As String
-        Dim strwkPtnum As String = ""
-        Dim strwkName As String
-        Dim strwkKana As String
-        Dim strwkBirth As String
         Dim intSkyMoney As Integer = 0
         Dim intNyuMoney As Integer = 0
         Dim intMisyuuMoney As Integer = 0
@@ -98,37 +93,35 @@ Public Class frmORCAMisyu
             End With
             intRetCode = Execute_QueryNpgSQL(strWWSQL, 1)
             If Not NpgsqlDataRdr Is Nothing AndAlso NpgsqlDataRdr.HasRows Then
-                intKaisu = -1
-                intX = 0
+                intRow = -1
                 With dgvData
                     .Visible = False
                     Do While NpgsqlDataRdr.Read
                         ' Starting at -1 makes the first row index 0. Since users cannot add rows,
                         ' the row just added is always the last one.
-                        intKaisu = intKaisu + 1
+                        intRow = intRow + 1
                         .Rows.Add()
-                        .Rows(intKaisu).Cells(0).Value = NpgsqlDataRdr("ptnum").ToString.Trim
-                        .Rows(intKaisu).Cells(1).Value = NpgsqlDataRdr("name").ToString.Trim
-                        .Rows(intKaisu).Cells(2).Value = NpgsqlDataRdr("kananame").ToString.Trim
+                        .Rows(intRow).Cells(0).Value = NpgsqlDataRdr("ptnum").ToString.Trim
+                        .Rows(intRow).Cells(1).Value = NpgsqlDataRdr("name").ToString.Trim
+                        .Rows(intRow).Cells(2).Value = NpgsqlDataRdr("kananame").ToString.Trim
                         strSeiBetu = "男"
                         ' Only "2" shows 女. Any other value, including empty, shows 男.
                         If NpgsqlDataRdr("sex").ToString = "2" Then
                             strSeiBetu = "女"
                         End If
-                        .Rows(intKaisu).Cells(3).Value = strSeiBetu
-                        .Rows(intKaisu).Cells(4).Value = Convert_ORCADate_Wareki2(NpgsqlDataRdr("sryymd").ToString.Trim)
+                        .Rows(intRow).Cells(3).Value = strSeiBetu
+                        .Rows(intRow).Cells(4).Value = Convert_ORCADate_Wareki2(NpgsqlDataRdr("sryymd").ToString.Trim)
                         ' A null amount cannot convert to Integer. The error goes to the Catch,
                         ' and rows already added stay in the grid.
                         intSkyMoney = NpgsqlDataRdr("skymoney")
-                        .Rows(intKaisu).Cells(5).Value = intSkyMoney.ToString("#,##0")
+                        .Rows(intRow).Cells(5).Value = intSkyMoney.ToString("#,##0")
                         intNyuMoney = NpgsqlDataRdr("nyukin_total")
-                        .Rows(intKaisu).Cells(6).Value = intNyuMoney.ToString("#,##0")
+                        .Rows(intRow).Cells(6).Value = intNyuMoney.ToString("#,##0")
                         ' Unpaid is billed minus paid, so 3,000 billed and 1,000 paid shows 2,000.
                         ' An overpayment shows as negative, because the query keeps any nonzero
                         ' difference.
                         intMisyuuMoney = intSkyMoney - intNyuMoney
-                        .Rows(intKaisu).Cells(7).Value = intMisyuuMoney.ToString("#,##0")
-                        intX = intX + 1
+                        .Rows(intRow).Cells(7).Value = intMisyuuMoney.ToString("#,##0")
                         ' Lets the window repaint during a long read, but also lets clicks such as
                         ' Close run mid-loop.
                         Application.DoEvents()
