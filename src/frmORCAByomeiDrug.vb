@@ -6,7 +6,6 @@ Public Class frmORCAByomeiDrug
         Dim ret As Integer
         Dim strSQL As String = ""
         Dim drugDay As String = ""
-        Dim tmpDay As String = ""
 
         '   フォームのアイコンをメイン画面用と共通のものとする（カスタマイズ物は除く）。
         Me.Icon = frmMain.Icon
@@ -41,15 +40,6 @@ Public Class frmORCAByomeiDrug
         Dim ret As Integer = -1
         Dim loadcnt As Integer
         Dim i As Integer = 0
-        Dim j As Integer = 0
-        Dim r As Integer
-        Dim tmpCalcu As Integer = 0
-
-        Dim tmpCode As String = ""
-        Dim tmpZaiNum As String = ""
-
-        Dim cnt As Integer = 0
-        Dim loopCnt As Integer = 0
 
         Try
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -73,7 +63,6 @@ Public Class frmORCAByomeiDrug
                 ' i starts at -1 so the first added row is at index 0 and i always points at the
                 ' row just added.
                 i = -1  'インデックス
-                r = 0
                 With Me.dgvData
                     .Visible = False
 
@@ -93,11 +82,11 @@ Public Class frmORCAByomeiDrug
                         End If
                         '3列目  開始日
                         If IsDBNull(NpgsqlDataRdr("sryymd")) = False Then
-                            If NpgsqlDataRdr("sryymd").ToString.Trim.Length > 0 Then .Rows(i).Cells(2).Value = Convert_ORCADate_Wareki2(CStr(NpgsqlDataRdr("sryymd")))
+                            If NpgsqlDataRdr("sryymd").ToString.Trim.Length > 0 Then .Rows(i).Cells(2).Value = Convert_ORCADate_Wareki2(NpgsqlDataRdr("sryymd"))
                         End If
                         '4列目  終了日
                         If IsDBNull(NpgsqlDataRdr("tenkiymd")) = False Then
-                            If NpgsqlDataRdr("tenkiymd").ToString.Trim.Length > 0 Then .Rows(i).Cells(3).Value = Convert_ORCADate_Wareki2(CStr(NpgsqlDataRdr("tenkiymd")))
+                            If NpgsqlDataRdr("tenkiymd").ToString.Trim.Length > 0 Then .Rows(i).Cells(3).Value = Convert_ORCADate_Wareki2(NpgsqlDataRdr("tenkiymd"))
                         End If
                         '5列目  転帰区分 tenkikbn
                         If IsDBNull(NpgsqlDataRdr("tenkikbn")) = False Then
@@ -141,7 +130,7 @@ Public Class frmORCAByomeiDrug
     Private Function Set_Data2() As Integer
         Dim ret As Integer
         Dim strSQL As String
-        Dim strSQL2() As String = New String(20) {}
+        Dim aryZaiNum() As String = New String(20) {}
         Dim aryZaiKaisu() As String = New String(20) {}
         Dim strSQL3 As String
         Dim strSQL4 As String
@@ -154,20 +143,13 @@ Public Class frmORCAByomeiDrug
         Dim strprtDay As String
         Dim kind As Integer
         Dim xx As Integer
-        Dim tmpCol As Integer
-        Dim id2 As Integer = 0
-        Dim id3 As Integer = 0
         Dim tmpZaiNum As Integer = 0
         Dim cnt1 As Integer = 0
         Dim cnt2 As Integer = 0
         Dim tmpCnt As Integer
-        Dim tmpCalcu As Integer
+        Dim intRp As Integer
         Dim tmpCode As String = ""
-        Dim tmpKeta As Integer = 0
         Dim Dsuryo As Decimal = 0
-        Dim tmpTani As String = ""
-        Dim tmpCode2 As String = ""
-        Dim strZaikaisu2 As String = ""
 
         ' The label must become 8 digits once slashes are removed, or Substring throws here and
         ' Set_Data2 has no Try. Example: "2023/02/05" gives "20230205", so sryym is '202302' and
@@ -175,18 +157,12 @@ Public Class frmORCAByomeiDrug
         strprtDay = lbDrugDay.Text.Replace("/", "")
 
         xx = 0
-        tmpCol = 0
         tmpZaiNum = 0
-        id2 = 0
-        id3 = 0
         cnt1 = 0
         cnt2 = 0
         tmpCode = ""
-        tmpKeta = 0
         Dsuryo = 0
-        strZaikaisu2 = ""
-        tmpCode2 = ""
-        ' tbl_sryact_main has one day_N column per day of the month. A non-zero value on the
+        ' tbl_sryacct_main has one day_N column per day of the month. A non-zero value on the
         ' dispensing day selects that zainum.
         strSQL = "select zainum,hkncombi,zaikaisu" &
                 " from tbl_sryacct_main" &
@@ -197,20 +173,19 @@ Public Class frmORCAByomeiDrug
         ret = Execute_QueryNpgSQL(strSQL, 1)
         ' Slots 1 to 20 are used; slot 0 of each 21-element array stays empty.
         For r As Integer = 1 To 20
-            strSQL2(r) = ""
+            aryZaiNum(r) = ""
             aryZaiKaisu(r) = ""
         Next
         tmpCnt = 0
         strWork = ""
 
-        '20230220 ADD ST
         If NpgsqlDataRdr Is Nothing = False AndAlso NpgsqlDataRdr.HasRows = True Then
             Do Until NpgsqlDataRdr.Read = False
                 tmpCnt = tmpCnt + 1
                 ' Only the first 20 zainum are kept. Later ones are left out of the IN list and
                 ' out of the zaikaisu lookup.
                 If tmpCnt <= 20 Then
-                    strSQL2(tmpCnt) = NpgsqlDataRdr("zainum").ToString
+                    aryZaiNum(tmpCnt) = NpgsqlDataRdr("zainum").ToString
                     aryZaiKaisu(tmpCnt) = NpgsqlDataRdr("zaikaisu").ToString
                     If strWork.Length = 0 Then
                         strWork = NpgsqlDataRdr("zainum").ToString
@@ -220,7 +195,6 @@ Public Class frmORCAByomeiDrug
                 End If
             Loop
         End If
-        '20230220 ADD ED
 
         ' No zainum on that day leaves no drugs to list, and an empty IN list is not valid SQL.
         If strWork.Length = 0 Then Return 0
@@ -244,19 +218,12 @@ Public Class frmORCAByomeiDrug
                 Do Until NpgsqlDataRdr.Read = False
                     xx = xx + 1
 
-                    If kind = 1 Then
-                        id2 = id2 + 1
-                    Else
-                        id3 = id3 + 1
-                    End If
-
                     ' A row is added only when the grid has fewer rows than read so far, so rows
                     ' that already exist are reused.
                     If xx > .Rows.Count Then
                         .Rows.Add()
                     End If
 
-                    tmpCol = 0
                     ' Rp numbers go up each time zainum changes. Example: zainum 1,1,3 gives Rp
                     ' 1,1,2. tmpZaiNum starts at 0, so the first row opens Rp 1 unless its zainum
                     ' is 0. A zainum that is not an integer makes Integer.Parse throw.
@@ -285,12 +252,12 @@ Public Class frmORCAByomeiDrug
                         End If
                     End If
                     If kind = 1 Then
-                        tmpCalcu = cnt1
+                        intRp = cnt1
                     Else
-                        tmpCalcu = cnt2
+                        intRp = cnt2
                     End If
 
-                    .Rows(xx - 1).Cells(1).Value = tmpCalcu.ToString
+                    .Rows(xx - 1).Cells(1).Value = intRp.ToString
 
                     If IsDBNull(NpgsqlDataRdr("DCode")) = False Then
                         .Rows(xx - 1).Cells(2).Value = NpgsqlDataRdr("DCode").ToString
@@ -302,10 +269,8 @@ Public Class frmORCAByomeiDrug
 
                     If IsDBNull(NpgsqlDataRdr("Dtani")) = False Then
                         .Rows(xx - 1).Cells(5).Value = NpgsqlDataRdr("Dtani").ToString
-                        tmpTani = NpgsqlDataRdr("Dtani").ToString
                     Else
                         .Rows(xx - 1).Cells(5).Value = ""
-                        tmpTani = ""
                     End If
 
                     If IsDBNull(NpgsqlDataRdr("Dname")) = False Then
@@ -329,7 +294,7 @@ Public Class frmORCAByomeiDrug
                         ' 1.
                         Dsuryo = 1
                         For tmpCnt = 1 To 20
-                            If strSQL2(tmpCnt) = NpgsqlDataRdr("zainum").ToString() Then
+                            If aryZaiNum(tmpCnt) = NpgsqlDataRdr("zainum").ToString() Then
                                 Dsuryo = Decimal.Parse(aryZaiKaisu(tmpCnt))
                                 Exit For
                             End If
@@ -344,7 +309,7 @@ Public Class frmORCAByomeiDrug
             End With
         End If
 
-
+        Return 0
     End Function
     Private Function Set_Grid() As Integer
         Dim ret As Integer = 0
@@ -402,9 +367,6 @@ Public Class frmORCAByomeiDrug
         Return ret
     End Function
     Private Function Set_Grid2() As Integer
-        Dim chkcol As New DataGridViewCheckBoxColumn()
-        Dim chkcol1 As New DataGridViewCheckBoxColumn()
-
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         With Me.dgvData2
