@@ -7,16 +7,10 @@ Imports Mono.Data.Sqlite
 Namespace System.Data.SqlServerCe
 
     Public Enum ResultSetOptions
-        None = 0
-        Updatable = 1
         Scrollable = 2
-        Sensitive = 4
-        Insensitive = 8
     End Enum
 
     Public Class SqlCeConnection
-        Implements IDisposable
-
         Friend ReadOnly Connection As SqliteConnection
 
         ''' <summary>Takes a Compact connection string ("Data Source=...sdf"); the file must exist.</summary>
@@ -36,19 +30,9 @@ Namespace System.Data.SqlServerCe
         Public Sub Open()
             Connection.Open()
         End Sub
-
-        Public Sub Close()
-            Connection.Close()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Connection.Dispose()
-        End Sub
     End Class
 
     Public Class SqlCeCommand
-        Implements IDisposable
-
         Private ReadOnly Command As SqliteCommand
 
         Public Sub New(ByVal commandText As String, ByVal connection As SqlCeConnection)
@@ -62,16 +46,10 @@ Namespace System.Data.SqlServerCe
         Public Function ExecuteResultSet(ByVal options As ResultSetOptions) As SqlCeResultSet
             Return New SqlCeResultSet(Command.ExecuteReader())
         End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Command.Dispose()
-        End Sub
     End Class
 
     ''' <summary>The rows of a query, read forward; a column's value by its name.</summary>
     Public Class SqlCeResultSet
-        Implements IDisposable
-
         Private ReadOnly Reader As DbDataReader
 
         Friend Sub New(ByVal reader As DbDataReader)
@@ -81,12 +59,6 @@ Namespace System.Data.SqlServerCe
         Public ReadOnly Property HasRows As Boolean
             Get
                 Return Reader.HasRows
-            End Get
-        End Property
-
-        Public ReadOnly Property IsClosed As Boolean
-            Get
-                Return Reader.IsClosed
             End Get
         End Property
 
@@ -102,10 +74,6 @@ Namespace System.Data.SqlServerCe
 
         Public Sub Close()
             Reader.Close()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Reader.Dispose()
         End Sub
     End Class
 

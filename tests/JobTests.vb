@@ -13,7 +13,6 @@ Public Class JobTests
 
     <Test>
     Public Sub Job01_StartsBehindTheLicenceDialogInTheTrial()
-        Dim password As String = ""
         Assert.That(FreeDayText, Does.Contain("21"))
         Assert.That(Window.Text, Iz.EqualTo("ORCA Family管理 - 試用中"))
 
