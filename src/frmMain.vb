@@ -172,8 +172,8 @@ Public Class frmMain
 
         Dim ORCAPTID As String = ""
         Dim ORCAPTID2 As String = ""
-        Dim Data As String
-        Dim Data2 As String
+        Dim DaihyoCode As String
+        Dim DaihyoCode2 As String
         Dim wwSQL As String = ""
         Dim wwWhere As String = ""
         Dim wwOrder As String = ""
@@ -194,14 +194,14 @@ Public Class frmMain
         If intDBType = 1 Then
             ' A non-empty result is the representative number of the family the patient already
             ' belongs to (see the fallback below).
-            Data = Get_Family_Data(ORCAPTID)
+            DaihyoCode = Get_Family_Data(ORCAPTID)
         Else
-            Data = Get_Family_Data_Compact(ORCAPTID)
+            DaihyoCode = Get_Family_Data_Compact(ORCAPTID)
         End If
 
         ' The patient is not in any family yet and a representative was typed, so registration is
         ' attempted.
-        If Data.Length = 0 AndAlso txtSCode2.Text.Length > 0 Then
+        If DaihyoCode.Length = 0 AndAlso txtSCode2.Text.Length > 0 Then
             If ORCAPTID = ORCAPTID2 Then
                 '代表者と検索対象者が同じなら最初に代表者登録するので検知しない
             Else
@@ -209,11 +209,11 @@ Public Class frmMain
                 If intDBType = 1 Then
                     ' A different representative must already be registered as one; otherwise
                     ' registration stops.
-                    Data2 = Get_Family_Data_Daihyo(ORCAPTID2)
+                    DaihyoCode2 = Get_Family_Data_Daihyo(ORCAPTID2)
                 Else
-                    Data2 = Get_Family_Data_Compact_Daihyo(ORCAPTID2)
+                    DaihyoCode2 = Get_Family_Data_Compact_Daihyo(ORCAPTID2)
                 End If
-                If Data2.Length = 0 Then
+                If DaihyoCode2.Length = 0 Then
                     '代表登録されていない場合は中止
                     MessageBox.Show("代表者患者が代表登録されていません。", "Family登録", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -248,7 +248,7 @@ Public Class frmMain
                 Exit Sub
             End If
         Else
-            If Data.Length = 0 Then
+            If DaihyoCode.Length = 0 Then
                 MessageBox.Show("ファミリー情報未登録です。", "未登録", _
                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
@@ -257,8 +257,8 @@ Public Class frmMain
 
         ' If no representative was typed, use the one found for the patient. A typed
         ' representative takes precedence over the stored one.
-        If ORCAPTID2.Length = 0 AndAlso Data.Length > 0 Then
-            ORCAPTID2 = Data
+        If ORCAPTID2.Length = 0 AndAlso DaihyoCode.Length > 0 Then
+            ORCAPTID2 = DaihyoCode
         End If
 
         If intDBType = 1 Then
